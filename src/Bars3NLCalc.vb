@@ -1,0 +1,3 @@
+Partial Public Class Bars3NLCalc
+    Inherits Form
+End Class

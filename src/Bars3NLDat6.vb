@@ -1,0 +1,3 @@
+Partial Public Class Bars3NLDat6
+    Inherits Form
+End Class

@@ -1,0 +1,40 @@
+Module Bars3NLModule
+    Public Fm, Fmat, DirOpen, Cr As String
+    Public InOut, KdataChange, KnewUFileA, KindPost, KdataBackup, MultiColor As Integer
+    Public UFileA(6) As String
+
+    ' オプション: 1行目 KdataBackup、2行目 MultiColor。ファイルがなければ既定値のまま
+    Sub OptFileIn()
+        Dim F As String = Path.Combine(DirOpen, "Bars3NLOpt.txt")
+        If Not File.Exists(F) Then Exit Sub
+        Dim s() As String = File.ReadAllLines(F)
+        KdataBackup = CInt(s(0))
+        MultiColor = CInt(s(1))
+    End Sub
+
+    Sub OptFileOut()
+        File.WriteAllLines(Path.Combine(DirOpen, "Bars3NLOpt.txt"), {CStr(KdataBackup), CStr(MultiColor)})
+    End Sub
+
+    ' 最近使用したファイル（新しい順に６つまで）
+    Sub UseFileAIn()
+        Dim F As String = Path.Combine(DirOpen, "Bars3NLUse.txt")
+        If Not File.Exists(F) Then Exit Sub
+        Dim s() As String = File.ReadAllLines(F)
+        For i = 1 To Math.Min(6, s.Length)
+            UFileA(i) = s(i - 1)
+        Next
+    End Sub
+
+    ' Fを先頭に置き、同じパスの古い位置は除き、７番目は捨てて書き出す
+    Sub UseFileAOut(ByVal F As String)
+        Dim L As New List(Of String)(UFileA.Skip(1))
+        L.Remove(F)
+        L.Insert(0, F)
+        For i = 1 To 6
+            UFileA(i) = L(i - 1)
+        Next
+        File.WriteAllLines(Path.Combine(DirOpen, "Bars3NLUse.txt"), L.Take(6).Where(Function(x) x <> ""))
+        KnewUFileA = 1
+    End Sub
+End Module

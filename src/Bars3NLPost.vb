@@ -1,0 +1,3 @@
+Partial Public Class Bars3NLPost
+    Inherits Form
+End Class
