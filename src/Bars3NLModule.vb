@@ -2,6 +2,8 @@ Module Bars3NLModule
     Public Fm, Fmat, DirOpen, Cr As String
     Public InOut, KdataChange, KnewUFileA, KindPost, KdataBackup, MultiColor As Integer
     Public UFileA(6) As String
+    ' 材料データ: MatD(k, 1) = ν、MatD(k, 2..9) = ε1, σ1 .. ε4, σ4（ε = 0 で終わり）
+    Public Nmat As Integer, MatD(,) As Double
 
     ' オプション: 1行目 KdataBackup、2行目 MultiColor。ファイルがなければ既定値のまま
     Sub OptFileIn()

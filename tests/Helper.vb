@@ -20,4 +20,22 @@ Module Helper
     Function Opt() As String
         Return Path.Combine(Application.StartupPath, "Bars3NLOpt.txt")
     End Function
+
+    Function Use() As String
+        Return Path.Combine(Application.StartupPath, "Bars3NLUse.txt")
+    End Function
+
+    Function Opened(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T).Last
+    End Function
 End Module
+
+' 各テストの後、プログラムの横に書かれたファイルを消す
+Public Class Clean
+    Implements IDisposable
+    Sub Dispose() Implements IDisposable.Dispose
+        File.Delete(Opt)
+        File.Delete(Use)
+        KdataChange = 0
+    End Sub
+End Class
