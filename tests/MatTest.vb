@@ -25,6 +25,7 @@ Public Class MatTest
         KdataBackup = 1
         Dat6(M, M.MenuFile2, F)
         Assert.True(File.Exists(F + ".bak"))
+        Assert.Equal(1, KnewUFileA)
         Assert.Equal({"2", "0.3,0.001,200,0.011,300", "0.2,0.002,20"}, File.ReadAllLines(F))
         Nmat = 0
         KdataChange = 1
