@@ -59,9 +59,9 @@ Partial Public Class Bars3NLCalc
         For it = 1 To 100
             Niter = it
             For m = 1 To Nmem
-                Dim c = Memb(m, 4), ep = 0.0
+                Dim c = Memb(m, 4), ep = 0.0, T = Tm(m), q = Dof(m)
                 For a = 0 To 2
-                    ep += (d0(Dof(m)(6 + a)) - d0(Dof(m)(a))) * Tm(m)(0, a)
+                    ep += (d0(q(6 + a)) - d0(q(a))) * T(0, a)
                 Next
                 ep = Math.Abs(ep / Ln(m))
                 E(m) = If(ep = 0, MatD(c, 3) / MatD(c, 2), Sig(c, ep) / ep)
