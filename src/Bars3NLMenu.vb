@@ -13,6 +13,13 @@ Partial Public Class Bars3NLMenu
     ''' Bars3NLDat6 treats Fm as the file to read.
     ''' </summary>
     Private Sub UFileAOpen(ByVal i As Integer)
+        If KdataChange > 0 Then
+            If MsgBox(Fmat + "ファイルが変更されていますが、保存なしでよいですか？", vbYesNo, _
+                            "データ変更の警告") <> vbYes Then
+                Exit Sub
+            End If
+            KdataChange = 0
+        End If
         Fm = UFileA(i)
         InOut = 0
         Dim Fdat6 As New Bars3NLDat6
@@ -82,9 +89,6 @@ Partial Public Class Bars3NLMenu
                             "データ変更の警告") <> vbYes Then
                 Exit Sub
             End If
-            ' Once the user accepts losing the changes, the flag is cleared so the warning is not
-            ' shown again.
-            KdataChange = 0
         End If
         Dim Fcalc As New Bars3NLCalc
         Fcalc.Show()

@@ -28,11 +28,11 @@ Public Class MatTest
         Assert.Equal(1, KnewUFileA)
         Assert.Equal({"2", "0.3,0.001,200,0.011,300", "0.2,0.002,20"}, File.ReadAllLines(F))
         Nmat = 0
-        KdataChange = 1
         M = New Bars3NLMenu
         M.Show()
         Assert.Equal("1: " + F, M.UseFileA1.Text)
         M.UseFileA1.PerformClick()
+        KdataChange = 1
         Opened(Of Bars3NLDat6).Button2.PerformClick()
         Assert.Equal(2, Nmat)
         Assert.Equal(300, MatD(1, 5))

@@ -19,8 +19,10 @@ Public Class MenuTest
         M.Close()
     End Sub
 
-    <Fact> Sub EndWarnsOfUnsavedData()
+    <Fact> Sub EndAndRecentFileWarnOfUnsavedData()
         KdataChange = 1
-        Assert.Equal(1, Msgs(Sub() Call New Bars3NLMenu().MenuEnd.PerformClick()))
+        Dim M As New Bars3NLMenu
+        Assert.Equal(1, Msgs(Sub() M.MenuEnd.PerformClick()))
+        Assert.Equal(1, Msgs(Sub() M.UseFileA1.PerformClick()))
     End Sub
 End Class
