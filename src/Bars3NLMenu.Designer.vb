@@ -32,11 +32,11 @@ Partial Public Class Bars3NLMenu
     Friend WithEvents UseFileA6 As System.Windows.Forms.MenuItem
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuOption As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuBackup As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuMultiColor As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuRound As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuMainValue As System.Windows.Forms.MenuItem
     Friend WithEvents Label4 As System.Windows.Forms.Label
     'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
     'Windows フォーム デザイナを使用して修正できます。  
@@ -48,9 +48,9 @@ Partial Public Class Bars3NLMenu
         Me.MenuFile0 = New System.Windows.Forms.MenuItem
         Me.MenuFile1 = New System.Windows.Forms.MenuItem
         Me.MenuFile2 = New System.Windows.Forms.MenuItem
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem
-        Me.MenuItem3 = New System.Windows.Forms.MenuItem
+        Me.MenuOption = New System.Windows.Forms.MenuItem
+        Me.MenuBackup = New System.Windows.Forms.MenuItem
+        Me.MenuMultiColor = New System.Windows.Forms.MenuItem
         Me.UseFileA = New System.Windows.Forms.MenuItem
         Me.UseFileA1 = New System.Windows.Forms.MenuItem
         Me.UseFileA2 = New System.Windows.Forms.MenuItem
@@ -63,8 +63,8 @@ Partial Public Class Bars3NLMenu
         Me.menuPost = New System.Windows.Forms.MenuItem
         Me.MenuDisp = New System.Windows.Forms.MenuItem
         Me.MenuStDraw = New System.Windows.Forms.MenuItem
-        Me.MenuItem4 = New System.Windows.Forms.MenuItem
-        Me.MenuItem5 = New System.Windows.Forms.MenuItem
+        Me.MenuRound = New System.Windows.Forms.MenuItem
+        Me.MenuMainValue = New System.Windows.Forms.MenuItem
         Me.MenuEnd = New System.Windows.Forms.MenuItem
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
@@ -79,7 +79,7 @@ Partial Public Class Bars3NLMenu
         'menuData
         '
         Me.menuData.Index = 0
-        Me.menuData.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuFile0, Me.MenuFile1, Me.MenuFile2, Me.MenuItem1, Me.UseFileA})
+        Me.menuData.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuFile0, Me.MenuFile1, Me.MenuFile2, Me.MenuOption, Me.UseFileA})
         Me.menuData.Text = "材料データ      "
         '
         'MenuFile0
@@ -97,21 +97,21 @@ Partial Public Class Bars3NLMenu
         Me.MenuFile2.Index = 2
         Me.MenuFile2.Text = "ファイルへ保存"
         '
-        'MenuItem1
+        'MenuOption
         '
-        Me.MenuItem1.Index = 3
-        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem2, Me.MenuItem3})
-        Me.MenuItem1.Text = "オプション"
+        Me.MenuOption.Index = 3
+        Me.MenuOption.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuBackup, Me.MenuMultiColor})
+        Me.MenuOption.Text = "オプション"
         '
-        'MenuItem2
+        'MenuBackup
         '
-        Me.MenuItem2.Index = 0
-        Me.MenuItem2.Text = "バックアップファイル作成"
+        Me.MenuBackup.Index = 0
+        Me.MenuBackup.Text = "バックアップファイル作成"
         '
-        'MenuItem3
+        'MenuMultiColor
         '
-        Me.MenuItem3.Index = 1
-        Me.MenuItem3.Text = "材料別色分け"
+        Me.MenuMultiColor.Index = 1
+        Me.MenuMultiColor.Text = "材料別色分け"
         '
         'UseFileA
         '
@@ -163,7 +163,7 @@ Partial Public Class Bars3NLMenu
         'menuPost
         '
         Me.menuPost.Index = 2
-        Me.menuPost.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuDisp, Me.MenuStDraw, Me.MenuItem4, Me.MenuItem5})
+        Me.menuPost.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuDisp, Me.MenuStDraw, Me.MenuRound, Me.MenuMainValue})
         Me.menuPost.Text = "後処理        "
         '
         'MenuDisp
@@ -176,15 +176,15 @@ Partial Public Class Bars3NLMenu
         Me.MenuStDraw.Index = 1
         Me.MenuStDraw.Text = "応力図の作画"
         '
-        'MenuItem4
+        'MenuRound
         '
-        Me.MenuItem4.Index = 2
-        Me.MenuItem4.Text = "解析結果の端数処理"
+        Me.MenuRound.Index = 2
+        Me.MenuRound.Text = "解析結果の端数処理"
         '
-        'MenuItem5
+        'MenuMainValue
         '
-        Me.MenuItem5.Index = 3
-        Me.MenuItem5.Text = "解析結果の主要値表示"
+        Me.MenuMainValue.Index = 3
+        Me.MenuMainValue.Text = "解析結果の主要値表示"
         '
         'MenuEnd
         '

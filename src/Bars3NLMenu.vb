@@ -162,11 +162,11 @@ Partial Public Class Bars3NLMenu
 
         ' The check marks are set only after the options are read, so they show the loaded values.
         If KdataBackup > 0 Then
-            MenuItem2.Checked = True
+            MenuBackup.Checked = True
         End If
 
         If MultiColor > 0 Then
-            MenuItem3.Checked = True
+            MenuMultiColor.Checked = True
         End If
 
         ' The recent-file list must be loaded before UFileAtreat fills the menu from it.
@@ -204,12 +204,12 @@ Partial Public Class Bars3NLMenu
         UFileAOpen(6)
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
-        If MenuItem2.Checked = True Then
-            MenuItem2.Checked = False
+    Private Sub MenuBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuBackup.Click
+        If MenuBackup.Checked = True Then
+            MenuBackup.Checked = False
             KdataBackup = 0
         Else
-            MenuItem2.Checked = True
+            MenuBackup.Checked = True
             KdataBackup = 1
         End If
         ' Each toggle is saved straight away, so the choice persists even if the program is ended
@@ -217,25 +217,25 @@ Partial Public Class Bars3NLMenu
         OptFileOut()
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
-        If MenuItem3.Checked = True Then
-            MenuItem3.Checked = False
+    Private Sub MenuMultiColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuMultiColor.Click
+        If MenuMultiColor.Checked = True Then
+            MenuMultiColor.Checked = False
             MultiColor = 0
         Else
-            MenuItem3.Checked = True
+            MenuMultiColor.Checked = True
             MultiColor = 1
         End If
         OptFileOut()
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
+    Private Sub MenuRound_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRound.Click
         KindPost = 3
         Dim FPost As New Bars3NLPost
         FPost.Show()
 
     End Sub
 
-    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+    Private Sub MenuMainValue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuMainValue.Click
         KindPost = 4
         Dim FPost As New Bars3NLPost
         FPost.Show()

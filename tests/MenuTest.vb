@@ -5,17 +5,17 @@ Public Class MenuTest
         File.WriteAllLines(Use, {"/a.mat", "/b.mat"})
         Dim M As New Bars3NLMenu
         M.Show()
-        Assert.False(M.MenuItem2.Checked)
-        Assert.True(M.MenuItem3.Checked)
+        Assert.False(M.MenuBackup.Checked)
+        Assert.True(M.MenuMultiColor.Checked)
         Assert.Equal("2: /b.mat", M.UseFileA2.Text)
         Assert.False(M.UseFileA3.Enabled)
-        M.MenuItem2.PerformClick()
-        M.MenuItem3.PerformClick()
+        M.MenuBackup.PerformClick()
+        M.MenuMultiColor.PerformClick()
         M.Close()
         M = New Bars3NLMenu
         M.Show()
-        Assert.True(M.MenuItem2.Checked)
-        Assert.False(M.MenuItem3.Checked)
+        Assert.True(M.MenuBackup.Checked)
+        Assert.False(M.MenuMultiColor.Checked)
         M.Close()
     End Sub
 

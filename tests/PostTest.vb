@@ -3,7 +3,7 @@ Public Class PostTest
 
     Shared Function Post(ByVal Kind As Integer) As Bars3NLPost
         Dim M As New Bars3NLMenu
-        Call {M.MenuDisp, M.MenuStDraw, M.MenuItem4, M.MenuItem5}(Kind - 1).PerformClick()
+        Call {M.MenuDisp, M.MenuStDraw, M.MenuRound, M.MenuMainValue}(Kind - 1).PerformClick()
         Return Opened(Of Bars3NLPost)()
     End Function
 
@@ -52,7 +52,7 @@ Public Class PostTest
         Kcalc = 0
         Dim Live = Function() Application.OpenForms.OfType(Of Bars3NLPost).Count(Function(f) Not f.IsDisposed)
         Dim n = Live()
-        Assert.Equal(1, Msgs(Sub() Call New Bars3NLMenu().MenuItem5.PerformClick()))
+        Assert.Equal(1, Msgs(Sub() Call New Bars3NLMenu().MenuMainValue.PerformClick()))
         Assert.Equal(n, Live())
     End Sub
 End Class
