@@ -203,7 +203,7 @@ Partial Public Class Bars3NLMenu
         '
         'Label2
         '
-        Me.Label2.BackColor = System.Drawing.Color.FromArgb(CType(128, Byte), CType(255, Byte), CType(128, Byte))
+        Me.Label2.BackColor = System.Drawing.Color.FromArgb(128, 255, 128)
         Me.Label2.Font = New System.Drawing.Font("ＭＳ ゴシック", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Label2.Location = New System.Drawing.Point(88, 16)
         Me.Label2.Name = "Label2"
